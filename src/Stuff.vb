@@ -40,58 +40,58 @@ Module Stuff
             Dim GroupName As String = ""
             Dim Material As String = ""
 
-            Dim s As StreamReader = New StreamReader(New FileStream(file, FileMode.Open, FileAccess.Read))
-            Do
-                Dim line As String = s.ReadLine()
-                If line.StartsWith("v ") Then
-                    Dim p As New PointF3D
-                    Dim els As String() = line.Split({" "c}, StringSplitOptions.RemoveEmptyEntries)
-                    ' Values are parsed as Double and then stored as Single, losing precision
-                    ' beyond Single.
-                    p.X = CSng(Double.Parse(els(1), CultureInfo.InvariantCulture))
-                    p.Y = CSng(Double.Parse(els(2), CultureInfo.InvariantCulture))
-                    p.Z = CSng(Double.Parse(els(3), CultureInfo.InvariantCulture))
-                    VertexList.Add(p)
+            Using s As StreamReader = New StreamReader(New FileStream(file, FileMode.Open, FileAccess.Read))
+                Do Until s.EndOfStream = True
+                    Dim line As String = s.ReadLine()
+                    If line.StartsWith("v ") Then
+                        Dim p As New PointF3D
+                        Dim els As String() = line.Split({" "c}, StringSplitOptions.RemoveEmptyEntries)
+                        ' Values are parsed as Double and then stored as Single, losing precision
+                        ' beyond Single.
+                        p.X = CSng(Double.Parse(els(1), CultureInfo.InvariantCulture))
+                        p.Y = CSng(Double.Parse(els(2), CultureInfo.InvariantCulture))
+                        p.Z = CSng(Double.Parse(els(3), CultureInfo.InvariantCulture))
+                        VertexList.Add(p)
 
-                ElseIf line.StartsWith("vt ") Then
-                    Dim u As New UV
-                    Dim els As String() = line.Split({" "c}, StringSplitOptions.RemoveEmptyEntries)
-                    u.U = CSng(Double.Parse(els(1), CultureInfo.InvariantCulture))
-                    u.V = CSng(Double.Parse(els(2), CultureInfo.InvariantCulture))
-                    UVList.Add(u)
+                    ElseIf line.StartsWith("vt ") Then
+                        Dim u As New UV
+                        Dim els As String() = line.Split({" "c}, StringSplitOptions.RemoveEmptyEntries)
+                        u.U = CSng(Double.Parse(els(1), CultureInfo.InvariantCulture))
+                        u.V = CSng(Double.Parse(els(2), CultureInfo.InvariantCulture))
+                        UVList.Add(u)
 
-                ElseIf line.StartsWith("f ") Then
-                    Dim p As New Polygon
-                    Dim els As String() = line.Split({" "c}, StringSplitOptions.RemoveEmptyEntries)
-                    Dim i As Integer
-                    Dim v As PVertex
-                    For i = 1 To els.GetUpperBound(0)
-                        If els(i) <> "" Then
-                            Dim subels() As String = els(i).Split("/"c)
-                            ' OBJ indices are 1-based, so they are stored 0-based. Any normal
-                            ' index after the second slash is dropped.
-                            v.VertNum = CDbl(subels(0)) - 1
-                            If subels.Length > 1 AndAlso subels(1) <> "" Then
-                                v.UVNum = CDbl(subels(1)) - 1
-                            Else
-                                v.UVNum = 0
+                    ElseIf line.StartsWith("f ") Then
+                        Dim p As New Polygon
+                        Dim els As String() = line.Split({" "c}, StringSplitOptions.RemoveEmptyEntries)
+                        Dim i As Integer
+                        Dim v As PVertex
+                        For i = 1 To els.GetUpperBound(0)
+                            If els(i) <> "" Then
+                                Dim subels() As String = els(i).Split("/"c)
+                                ' OBJ indices are 1-based, so they are stored 0-based. Any normal
+                                ' index after the second slash is dropped.
+                                v.VertNum = CDbl(subels(0)) - 1
+                                If subels.Length > 1 AndAlso subels(1) <> "" Then
+                                    v.UVNum = CDbl(subels(1)) - 1
+                                Else
+                                    v.UVNum = 0
+                                End If
+                                p.Vertices.Add(v)
                             End If
-                            p.Vertices.Add(v)
-                        End If
-                    Next
-                    p.GroupName = GroupName
-                    p.Material = Material
-                    PolyList.Add(p)
+                        Next
+                        p.GroupName = GroupName
+                        p.Material = Material
+                        PolyList.Add(p)
 
-                ElseIf line.StartsWith("g ") Then
-                    ' The group name is the whole rest of the line and applies to every following
-                    ' face until the next g line.
-                    GroupName = line.Substring(2)
-                ElseIf line.StartsWith("usemtl ") Then
-                    Material = line.Substring(7)
-                End If
-            Loop Until s.EndOfStream = True
-            s.Close()
+                    ElseIf line.StartsWith("g ") Then
+                        ' The group name is the whole rest of the line and applies to every following
+                        ' face until the next g line.
+                        GroupName = line.Substring(2)
+                    ElseIf line.StartsWith("usemtl ") Then
+                        Material = line.Substring(7)
+                    End If
+                Loop
+            End Using
         End Sub
 
         Public Sub Save(ByVal file As String)
@@ -112,10 +112,12 @@ Module Stuff
             s.WriteLine()
             For i = 0 To PolyList.Count - 1
                 Dim p As Polygon = PolyList(i)
-                ' The g and usemtl lines are written once for each run of one group, using the
-                ' material of the first face in that run.
+                ' The g line is written once for each run of one group, and a usemtl line again
+                ' wherever the material changes within that run.
                 If i = 0 OrElse (p.GroupName <> PolyList(i - 1).GroupName) Then
                     s.WriteLine("g " + p.GroupName)
+                    s.WriteLine("usemtl " + p.Material)
+                ElseIf p.Material <> PolyList(i - 1).Material Then
                     s.WriteLine("usemtl " + p.Material)
                 End If
                 s.Write("f")

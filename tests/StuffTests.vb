@@ -55,7 +55,7 @@ Public Class StuffTests
         Assert.Equal("v 0.000000 0.000000 0.000000" & vbLf & "v 1.500000 0.000000 0.000000" & vbLf & "v 0.000000 1.000000 0.000000" & vbLf & vbLf &
             "vt 0.000000 0.250000" & vbLf & vbLf &
             "g a" & vbLf & "usemtl m2" & vbLf & "f 3/1 2/1 1/1" & vbLf &
-            "g b" & vbLf & "usemtl m1" & vbLf & "f 1/1 2/1 3/1" & vbLf & "f 2/1 3/1 1/1" & vbLf, System.IO.File.ReadAllText(file))
+            "g b" & vbLf & "usemtl m1" & vbLf & "f 1/1 2/1 3/1" & vbLf & "usemtl m3" & vbLf & "f 2/1 3/1 1/1" & vbLf, System.IO.File.ReadAllText(file))
     End Sub
 
     <Fact>
