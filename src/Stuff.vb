@@ -295,23 +295,23 @@ Module Stuff
             Me.Z = _z
         End Sub
 
-        Public Shared operator =(ByVal lhs As PointF3D, ByVal rhs As PointF3D) As Boolean
+        Public Shared Operator =(ByVal lhs As PointF3D, ByVal rhs As PointF3D) As Boolean
             Return lhs.X = rhs.X And lhs.Y = rhs.Y And lhs.Z = rhs.Z
         End Operator
 
-        Public Shared operator <>(ByVal lhs As PointF3D, ByVal rhs As PointF3D) As Boolean
+        Public Shared Operator <>(ByVal lhs As PointF3D, ByVal rhs As PointF3D) As Boolean
             Return Not (lhs = rhs)
         End Operator
 
         Public Shared Operator *(ByVal lhs As PointF3D, ByVal rhs As Single) As PointF3D
             Dim result As New PointF3D(lhs.X * rhs, lhs.Y * rhs, lhs.Z * rhs)
             Return result
-        End OPerator
+        End Operator
 
         Public Shared Operator /(ByVal lhs As PointF3D, ByVal rhs As Single) As PointF3D
             Dim result As New PointF3D(lhs.X / rhs, lhs.Y / rhs, lhs.Z / rhs)
             Return result
-        End OPerator
+        End Operator
 
         Public Shared Operator +(ByVal lhs As PointF3D, ByVal rhs As PointF3D) As PointF3D
             Dim result As New PointF3D(lhs.X + rhs.X, lhs.Y + rhs.Y, lhs.Z + rhs.Z)
