@@ -279,8 +279,7 @@ Module Stuff
 
         Public Shared Function Avg(ByVal uv1 As UV, ByVal uv2 As UV) As UV
             ' Midpoint of two coordinates, so (0,0) and (1,0.5) give (0.5,0.25).
-            Dim r As New UV((uv1.U + uv2.U) / 2, (uv1.V + uv2.V) / 2)
-            Return r
+            Return New UV((uv1.U + uv2.U) / 2, (uv1.V + uv2.V) / 2)
         End Function
     End Structure
 
@@ -304,18 +303,15 @@ Module Stuff
         End Operator
 
         Public Shared Operator *(ByVal lhs As PointF3D, ByVal rhs As Single) As PointF3D
-            Dim result As New PointF3D(lhs.X * rhs, lhs.Y * rhs, lhs.Z * rhs)
-            Return result
+            Return New PointF3D(lhs.X * rhs, lhs.Y * rhs, lhs.Z * rhs)
         End Operator
 
         Public Shared Operator /(ByVal lhs As PointF3D, ByVal rhs As Single) As PointF3D
-            Dim result As New PointF3D(lhs.X / rhs, lhs.Y / rhs, lhs.Z / rhs)
-            Return result
+            Return New PointF3D(lhs.X / rhs, lhs.Y / rhs, lhs.Z / rhs)
         End Operator
 
         Public Shared Operator +(ByVal lhs As PointF3D, ByVal rhs As PointF3D) As PointF3D
-            Dim result As New PointF3D(lhs.X + rhs.X, lhs.Y + rhs.Y, lhs.Z + rhs.Z)
-            Return result
+            Return New PointF3D(lhs.X + rhs.X, lhs.Y + rhs.Y, lhs.Z + rhs.Z)
         End Operator
 
         Public Shared Function Distance(ByVal p1 As PointF3D, ByVal p2 As PointF3D) As Single
